@@ -43,9 +43,8 @@ Public Class Form1
             Label3.Text = "Page: " & i
             Dim x As Object
             x = CreateObject("WinHttp.WinHttpRequest.5.1")
-            ' Every "=1" in the URL is replaced, so this relies on Label2 ending in "page=1"; a
-            ' "=1" in the user name changes too.
-            x.Open("GET", Replace(get_url, "=1", "=" & i), False) ' Because asynchronous requests suck.
+            ' Only the page number after the URL's last "=" changes; the user name stays as typed.
+            x.Open("GET", Microsoft.VisualBasic.Left(get_url, InStrRev(get_url, "=")) & i, False) ' Because asynchronous requests suck.
             x.Send()
             ' "x.ResponseText" should now be filled really should check ReadState but I can't get the constants to work.
             ' Just printing the html to a textbox for now.
