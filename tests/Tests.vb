@@ -76,27 +76,31 @@ Public Class FriendsTests
     Public Sub SelectingAFriendOpensItsPage()
         Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Dim opened = Path.Combine(folder, "opened")
-        Dim browser = Path.Combine(folder, "http:", "500px.com", "bob")
-        Directory.CreateDirectory(Path.GetDirectoryName(browser))
-        File.WriteAllText(browser, "#!/bin/sh" & vbLf & "echo bob >> '" & opened & "'" & vbLf)
-        Process.Start("chmod", "+x """ & browser & """").WaitForExit()
+        Directory.CreateDirectory(Path.Combine(folder, "http:", "500px.com"))
+        For Each name In {"bob", "frank"}
+            Dim browser = Path.Combine(folder, "http:", "500px.com", name)
+            File.WriteAllText(browser, "#!/bin/sh" & vbLf & "echo " & name & " >> '" & opened & "'" & vbLf)
+            Process.Start("chmod", "+x """ & browser & """").WaitForExit()
+        Next
         Dim before = Environment.CurrentDirectory
         Environment.CurrentDirectory = folder
         Try
             Using form As New Form1()
                 form.Show()
                 Dim list = GetFriends(form, "alice")
-                list.SelectedItem = "000042 /bob"
-                For attempt = 1 To 100
-                    If File.Exists(opened) Then Exit For
-                    Threading.Thread.Sleep(100)
+                For Each row In {"000042 /bob", "1234567 /frank"}
+                    list.SelectedItem = row
+                    For attempt = 1 To 100
+                        If File.Exists(opened) AndAlso File.ReadAllText(opened).Contains(row.Split("/"c)(1)) Then Exit For
+                        Threading.Thread.Sleep(100)
+                    Next
                 Next
                 ' Windows fires the handler with nothing selected when the list is cleared; Mono does not,
                 ' so deselecting takes that path here.
                 list.SelectedIndex = -1
                 GetFriends(form, "alice")
                 Threading.Thread.Sleep(1000)
-                Assert.Equal({"bob"}, File.ReadAllLines(opened))
+                Assert.Equal({"bob", "frank"}, File.ReadAllLines(opened))
                 Assert.Null(list.SelectedItem)
             End Using
         Finally
