@@ -2,7 +2,7 @@ Public Class Form1
     Function getto(t, st)
         Dim f As String
         f = ""
-        If InStr(t, st) + 0 > 0 Then
+        If InStr(t, st) > 0 Then
             f = Microsoft.VisualBasic.Left(t, InStr(t, st) - 1)
         Else
             f = ""
@@ -12,7 +12,7 @@ Public Class Form1
     Function stripto(t, st)
         Dim f As String
         f = ""
-        If InStr(t, st) + 0 > 0 Then
+        If InStr(t, st) > 0 Then
             f = Mid(t, InStr(t, st) + Len(st), Len(t))
         Else
             f = ""
@@ -23,7 +23,7 @@ Public Class Form1
         Dim f As String
         f = "" & z
         ' Example: 42 with anz 6 gives "000042"; longer values stay unchanged.
-        Do While Len(f) + 0 < anz
+        Do While Len(f) < anz
             f = "0" & f
         Loop
         Return f
@@ -51,7 +51,7 @@ Public Class Form1
             text = x.ResponseText
             TextBox2.Text = text
             ' No link to the next page marks the last page, which is still parsed before exiting.
-            If InStr(text, "page=" & i + 1) + 0 <= 0 Then ready = False
+            If InStr(text, "page=" & i + 1) <= 0 Then ready = False
             Do While InStr(text, "<div class=""friend-row"">") > 0
                 text = stripto(text, "<div class=""friend-row"">")
                 text = stripto(text, "<h2><a href=""")
