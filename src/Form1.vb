@@ -75,7 +75,7 @@ Public Class Form1
     Private Sub ListBox1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles ListBox1.SelectedIndexChanged
         If ListBox1.SelectedItem Is Nothing Then Exit Sub
         Dim get_url As String
-        get_url = "http://500px.com" & Mid(ListBox1.SelectedItem, InStr(ListBox1.SelectedItem, " ") + 1, 100)
+        get_url = "http://500px.com" & stripto(ListBox1.SelectedItem, " ")
         System.Diagnostics.Process.Start(get_url)
     End Sub
 
